@@ -262,7 +262,7 @@ Public Class Form1
         TableLayoutPanel1.Controls.Clear()
 
         ' StrKey must hold at least 65 entries (13 columns x 5 rows), or indexing throws. Entries
-        ' are read late-bound through .Text and .Key.
+        ' are read late-bound through .Text and .ValKey.
         For i As Integer = 0 To 64
 
             Btn(i) = New ExButton
@@ -276,7 +276,7 @@ Public Class Form1
                 .Margin = New System.Windows.Forms.Padding(0)
 
                 .Text = StrKey(i).Text       'テキストを設定
-                .Tag = StrKey(i).Key         'タグの設定
+                .Tag = StrKey(i).ValKey      'タグの設定
                 .BackgroundImage = bmp       'ボタンイメージ
                 .ForeColor = Color.White     '文字色
 

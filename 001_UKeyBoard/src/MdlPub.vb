@@ -111,7 +111,7 @@ Module MdlPub
         ''' a SendKeys.wVk value before using it. The empty string appears both on blank keys and on
         ''' a few labelled ones.
         ''' </summary>
-        Public ReadOnly Property c() As Object
+        Public ReadOnly Property ValKey() As Object
             Get
                 Return Me._Key
             End Get

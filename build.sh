@@ -1,0 +1,11 @@
+#!/bin/sh
+# Builds U_KeyBoard, U_Point and the stand-ins of stubs/ into out/, and the tests into tests/bin/.
+# "build.sh test" then runs the tests; they open forms, so they need a display (xvfb-run -a).
+set -e
+cd "$(dirname "$0")"
+mkdir -p out
+gcc -shared -fPIC -o out/libuser32.so stubs/user32/user32.c
+dotnet build tests/Tests.vbproj -nologo -v q
+[ "${1:-}" = test ] || exit 0
+LANG=ja_JP.UTF-8 MONO_IOMAP=all mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+    tests/bin/Tests.dll -noshadow -parallel none
