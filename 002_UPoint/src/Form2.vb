@@ -53,6 +53,13 @@ Public Class Form2
         If addedFont Is Nothing Then
             Exit Sub
         End If
+        ' Debian's libgdiplus cannot measure a family loaded from memory (GetEmHeight throws):
+        ' then, as when no family was loaded, the designer fonts remain.
+        Try
+            addedFont.GetEmHeight(FontStyle.Regular)
+        Catch ex As ArgumentException
+            Exit Sub
+        End Try
         ' Applies the font only when a family was loaded; otherwise the designer fonts remain.
         Call GetAllControls(Me)
     End Sub

@@ -78,6 +78,12 @@ int AttachThreadInput(int attach, int attach_to, int do_attach)
     return 1;
 }
 
+int AnimateWindow(intptr_t hwnd, int time, int flags)
+{
+    (void)hwnd; (void)time; (void)flags;
+    return 1;
+}
+
 /* The Shift_JIS code in wParam (one byte, or lead and trail byte) is written as UTF-8. */
 int SendMessageA(int hwnd, unsigned int msg, int wparam, int lparam)
 {

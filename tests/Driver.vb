@@ -1,0 +1,27 @@
+''' <summary>
+''' Reaches what the programs keep to themselves: U_Point's default form instances (My.Forms, by
+''' which its forms call each other) and the forms' timers.
+''' </summary>
+Module Driver
+
+    Const Hidden As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+    Function PointForm(ByVal name As String) As Form
+        Dim forms As Object = GetType(U_Point.Form1).Assembly.GetType("U_Point.My.MyProject").GetProperty("Forms", Hidden).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(name, Hidden).GetValue(forms), Form)
+    End Function
+
+    Sub Tick(ByVal form As Form)
+        Dim timer As Object = form.GetType().GetProperty("Timer1", Hidden).GetValue(form)
+        GetType(Timer).GetMethod("OnTick", Hidden).Invoke(timer, {EventArgs.Empty})
+    End Sub
+
+    Function Find(Of T As Control)(ByVal form As Form, ByVal name As String) As T
+        Return CType(form.Controls.Find(name, True)(0), T)
+    End Function
+
+    Function IsOpen(Of T As Form)() As Boolean
+        Return Application.OpenForms.OfType(Of T)().Any()
+    End Function
+
+End Module
