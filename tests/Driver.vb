@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Reaches what the programs keep to themselves: U_Point's default form instances (My.Forms, by
-''' which its forms call each other) and the forms' timers.
+''' which its forms call each other), the forms' timers and the keyboard's keys.
 ''' </summary>
 Module Driver
 
@@ -14,6 +14,14 @@ Module Driver
     Sub Tick(ByVal form As Form)
         Dim timer As Object = form.GetType().GetProperty("Timer1", Hidden).GetValue(form)
         GetType(Timer).GetMethod("OnTick", Hidden).Invoke(timer, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' The keys are not selectable, so PerformClick skips them: the click goes to OnClick, as a
+    ''' mouse click on the key does.
+    ''' </summary>
+    Sub Click(ByVal key As Control)
+        GetType(Control).GetMethod("OnClick", Hidden).Invoke(key, {EventArgs.Empty})
     End Sub
 
     Function Find(Of T As Control)(ByVal form As Form, ByVal name As String) As T

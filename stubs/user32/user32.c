@@ -84,9 +84,10 @@ int AnimateWindow(intptr_t hwnd, int time, int flags)
     return 1;
 }
 
-/* The Shift_JIS code in wParam (one byte, or lead and trail byte) is written as UTF-8. */
+/* The Shift_JIS code in wParam's low word (one byte, or lead and trail byte) is written as UTF-8. */
 int SendMessageA(int hwnd, unsigned int msg, int wparam, int lparam)
 {
+    unsigned int code = (unsigned int)wparam & 0xFFFF;
     char sjis[2], utf8[8] = {0};
     char *in = sjis, *out = utf8;
     size_t in_left = 0, out_left = sizeof utf8 - 1;
@@ -94,9 +95,9 @@ int SendMessageA(int hwnd, unsigned int msg, int wparam, int lparam)
     (void)hwnd; (void)lparam;
     if (msg != WM_IME_CHAR)
         return 0;
-    if (wparam > 0xFF)
-        sjis[in_left++] = (char)(wparam >> 8);
-    sjis[in_left++] = (char)wparam;
+    if (code > 0xFF)
+        sjis[in_left++] = (char)(code >> 8);
+    sjis[in_left++] = (char)code;
     cd = iconv_open("UTF-8", "CP932");
     if (cd != (iconv_t)-1) {
         iconv(cd, &in, &in_left, &out, &out_left);
