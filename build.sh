@@ -7,6 +7,9 @@ mkdir -p out
 gcc -shared -fPIC -o out/libuser32.so stubs/user32/user32.c
 gcc -shared -fPIC -o out/libfelicalib.so stubs/felicalib/felicalib.c
 dotnet build tests/Tests.vbproj -nologo -v q
+# Form2's postal lookup looks for data\USER.TXT: Windows finds Data there, Mono needs the link.
+ln -sfn Data out/data
+ln -sfn Data tests/bin/data
 [ "${1:-}" = test ] || exit 0
 LANG=ja_JP.UTF-8 MONO_IOMAP=all mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
     tests/bin/Tests.dll -noshadow -parallel none

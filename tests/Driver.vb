@@ -28,6 +28,25 @@ Module Driver
         Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>
+    ''' Runs the action and closes the message box that it shows; returns the box's message, or
+    ''' Nothing when none showed.
+    ''' </summary>
+    Function MessageOf(ByVal action As Action) As String
+        Dim shown As String = Nothing
+        Using closer As New Timer With {.Interval = 50}
+            AddHandler closer.Tick, Sub()
+                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToArray()
+                                            shown = CStr(box.GetType().GetField("msgbox_text", Hidden).GetValue(box))
+                                            box.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            action()
+        End Using
+        Return shown
+    End Function
+
     Function IsOpen(Of T As Form)() As Boolean
         Return Application.OpenForms.OfType(Of T)().Any()
     End Function

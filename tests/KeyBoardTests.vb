@@ -18,7 +18,7 @@ Public Class KeyBoardTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        form.Dispose()
+        form.Close()
         File.Delete(log)
     End Sub
 

@@ -421,8 +421,8 @@ Err_Exit:
             rs.Fields("adress1").Value = Lab_Ad1.Text
             rs.Fields("adress2").Value = Lab_Ad2.Text
             rs.Fields("mail").Value = Lab_Mail2.Text
-            rs.Fields("dm").Value = Lab_Dm2.Text
-            rs.Fields("mailmag").Value = Lab_Mailmag2.Text
+            rs.Fields("dm").Value = Lab_Dm2.Checked
+            rs.Fields("mailmag").Value = Lab_Mailmag2.Checked
             rs.Fields("crateday").Value = Format(Now, "yyyy/MM/dd")
 
 
@@ -456,7 +456,7 @@ Err_Exit:
                     ' The matched line is rebuilt from the form with every field wrapped in double
                     ' quotes, in the same column order as the SELECT above, and the last field set
                     ' to today's date in yyyy/MM/dd form.
-                    strData = """" & Lab_IdNo2.Text & """,""" & Lab_IdName1.Text & """,""" & Lab_IdName2.Text & """,""" & Lab_Namekana1.Text & """,""" & Lab_Namekana2.Text & """,""" & Lab_Tel2.Text & """,""" & Lab_Post2.Text & """,""" & Lab_Ad1.Text & """,""" & Lab_Ad2.Text & """,""" & Lab_Mail2.Text & """,""" & Lab_Dm2.Text & """,""" & Lab_Mailmag2.Text & """,""" & Format(Now, "yyyy/MM/dd") & """"
+                    strData = """" & Lab_IdNo2.Text & """,""" & Lab_IdName1.Text & """,""" & Lab_IdName2.Text & """,""" & Lab_Namekana1.Text & """,""" & Lab_Namekana2.Text & """,""" & Lab_Tel2.Text & """,""" & Lab_Post2.Text & """,""" & Lab_Ad1.Text & """,""" & Lab_Ad2.Text & """,""" & Lab_Mail2.Text & """,""" & Lab_Dm2.Checked & """,""" & Lab_Mailmag2.Checked & """,""" & Format(Now, "yyyy/MM/dd") & """"
                     ' Every line, changed or not, goes into the buffer with a newline, because the
                     ' file is rewritten in full rather than patched.
                     txtLine.AppendText(strData & System.Environment.NewLine)
