@@ -23,6 +23,9 @@ Public Class PointTests
         For Each form As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             form.Close()
         Next
+        For Each started As Process In Process.GetProcessesByName("osk").Concat(Keyboards())
+            started.Kill()
+        Next
         File.Delete(card)
     End Sub
 
@@ -73,6 +76,40 @@ Public Class PointTests
     ''' </summary>
     Private Shared Function Press(ByVal form As Form, ByVal button As String) As String
         Return MessageOf(AddressOf Find(Of Button)(form, button).PerformClick)
+    End Function
+
+    ''' <summary>
+    ''' Under Mono a keyboard started by U_Point is a mono process running U_KeyBoard.exe.
+    ''' </summary>
+    Private Shared Function Keyboards() As Process()
+        Return Process.GetProcesses().Where(Function(p) CommandLine(p).Contains("U_KeyBoard.exe")).ToArray()
+    End Function
+
+    Private Shared Function CommandLine(ByVal p As Process) As String
+        Try
+            Return File.ReadAllText("/proc/" & p.Id & "/cmdline").Replace(ChrW(0), " ")
+        Catch ex As IOException
+            Return ""
+        End Try
+    End Function
+
+    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim deadline As Date = Now.AddSeconds(5)
+        Do Until condition() OrElse Now > deadline
+            Threading.Thread.Sleep(50)
+        Loop
+        Return condition()
+    End Function
+
+    Private Function OpenScanPrompt() As Form
+        Directory.SetCurrentDirectory(Path.GetDirectoryName(data))
+        Dim main As Form = PointForm("Form1")
+        main.Show()
+        Find(Of Button)(main, "Button1").PerformClick()
+        Dim prompt As Form = PointForm("Form6")
+        Click(Find(Of Control)(prompt, "Pic_Btng"))
+        Assert.True(WaitFor(Function() Process.GetProcessesByName("osk").Length = 1))
+        Return prompt
     End Function
 
     Private Sub AssertHandedBack()
@@ -178,6 +215,34 @@ Public Class PointTests
         Press(form, "Btn_close")
         Assert.Equal({Header, Other}, Users)
         AssertHandedBack()
+    End Sub
+
+    <Fact>
+    Public Sub NameFieldStartsKeyboardFromTheProgramFolder()
+        Dim form As U_Point.Form2 = ScanCard()
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.Lab_IdName1, {New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)})
+        Assert.True(WaitFor(Function() Keyboards().Length = 1))
+        Assert.EndsWith(Path.GetDirectoryName(data) & "\U_KeyBoard.exe ", CommandLine(Keyboards()(0)))
+    End Sub
+
+    <Fact>
+    Public Sub PictureStartsOskAndBackClosesItWithThePrompt()
+        Dim prompt As Form = OpenScanPrompt()
+        Find(Of Button)(prompt, "Btn_close").PerformClick()
+        Assert.True(WaitFor(Function() Process.GetProcessesByName("osk").Length = 0))
+        Assert.False(IsOpen(Of U_Point.Form6)())
+        Assert.True(IsOpen(Of U_Point.Form1)())
+    End Sub
+
+    <Fact>
+    Public Sub OkWithAnotherCodeClosesOskAndThePromptStays()
+        Dim prompt As Form = OpenScanPrompt()
+        Dim code As TextBox = Find(Of TextBox)(prompt, "TextBox1")
+        Assert.Equal("*"c, code.PasswordChar)
+        code.Text = "guest"
+        Find(Of Button)(prompt, "Button1").PerformClick()
+        Assert.True(WaitFor(Function() Process.GetProcessesByName("osk").Length = 0))
+        Assert.True(IsOpen(Of U_Point.Form6)())
     End Sub
 
 End Class
