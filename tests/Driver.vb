@@ -11,9 +11,12 @@ Module Driver
         Return CType(forms.GetType().GetProperty(name, Hidden).GetValue(forms), Form)
     End Function
 
+    Function TimerOf(ByVal form As Form) As Timer
+        Return CType(form.GetType().GetProperty("Timer1", Hidden).GetValue(form), Timer)
+    End Function
+
     Sub Tick(ByVal form As Form)
-        Dim timer As Object = form.GetType().GetProperty("Timer1", Hidden).GetValue(form)
-        GetType(Timer).GetMethod("OnTick", Hidden).Invoke(timer, {EventArgs.Empty})
+        GetType(Timer).GetMethod("OnTick", Hidden).Invoke(TimerOf(form), {EventArgs.Empty})
     End Sub
 
     ''' <summary>

@@ -18,6 +18,8 @@ Public Class KeyBoardTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The keyboard's timer is not the form's component: it would tick on after the form.
+        TimerOf(form).Dispose()
         form.Close()
         File.Delete(log)
     End Sub

@@ -116,7 +116,7 @@ Public Class PointTests
         Dim main As Form = PointForm("Form1")
         Assert.False(IsOpen(Of U_Point.Form2)())
         Assert.False(Find(Of CheckBox)(main, "chk_Regist").Checked)
-        Assert.True(CType(main.GetType().GetProperty("Timer1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), Timer).Enabled)
+        Assert.True(TimerOf(main).Enabled)
     End Sub
 
     <Fact>
