@@ -43,12 +43,17 @@ Public Class PointTests
         Return File.ReadAllLines(Path.Combine(data, "USER.TXT"), ShiftJis)
     End Function
 
+    Private Shared Function ShowMain() As Form
+        Dim main As Form = PointForm("Form1")
+        main.Show()
+        Return main
+    End Function
+
     ''' <summary>
     ''' Form1 with registration mode on; a tick reads the card and opens Form2.
     ''' </summary>
     Private Function ScanCard() As U_Point.Form2
-        Dim main As Form = PointForm("Form1")
-        main.Show()
+        Dim main As Form = ShowMain()
         Find(Of CheckBox)(main, "chk_Regist").Checked = True
         Tick(main)
         Return CType(PointForm("Form2"), U_Point.Form2)
@@ -103,9 +108,7 @@ Public Class PointTests
 
     Private Function OpenScanPrompt() As Form
         Directory.SetCurrentDirectory(Path.GetDirectoryName(data))
-        Dim main As Form = PointForm("Form1")
-        main.Show()
-        Find(Of Button)(main, "Button1").PerformClick()
+        Find(Of Button)(ShowMain(), "Button1").PerformClick()
         Dim prompt As Form = PointForm("Form6")
         Click(Find(Of Control)(prompt, "Pic_Btng"))
         Assert.True(WaitFor(Function() Process.GetProcessesByName("osk").Length = 1))
@@ -121,15 +124,12 @@ Public Class PointTests
 
     <Fact>
     Public Sub CardOpensForm2OnlyInRegistrationMode()
-        Dim main As Form = PointForm("Form1")
-        main.Show()
-        Tick(main)
+        Tick(ShowMain())
         Assert.False(IsOpen(Of U_Point.Form2)())
 
-        Find(Of CheckBox)(main, "chk_Regist").Checked = True
-        Tick(main)
+        Dim form As U_Point.Form2 = ScanCard()
         Assert.True(IsOpen(Of U_Point.Form2)())
-        Assert.Equal("0123456789ABCDEF", CType(PointForm("Form2"), U_Point.Form2).Lab_IdNo2.Text)
+        Assert.Equal("0123456789ABCDEF", form.Lab_IdNo2.Text)
     End Sub
 
     <Fact>
