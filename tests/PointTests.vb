@@ -163,7 +163,8 @@ Public Class PointTests
             {Sub() form.Lab_Ad1.Text = "東京都；", "住所１にセミコロンが入力されています"},
             {Sub() form.Lab_IdName1.Text = "山'田", "おなまえ１にクォーテーションが入力されています"},
             {Sub() form.Lab_IdName2.Text = "太""郎", "おなまえ２にクォーテーションが入力されています"},
-            {Sub() form.Lab_Ad1.Text = "東京都～", "住所１にチルダが入力されています"}}
+            {Sub() form.Lab_Ad1.Text = "東京都～", "住所１にチルダが入力されています"},
+            {Sub() form.Lab_Ad2.Text = "1-2~3", "住所２がにチルダが入力されています"}}
         For Each check As KeyValuePair(Of Action, String) In cases
             Fill(form)
             check.Key.Invoke()

@@ -382,7 +382,7 @@ Err_Exit:
             Exit Sub
         End If
         If InStr(Lab_Ad2.Text, "~") <> 0 Or InStr(Lab_Ad2.Text, "～") <> 0 Then
-            MsgBox("住所２がにクォーテーションが入力されています", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "U_Point　ポイント管理システム")
+            MsgBox("住所２がにチルダが入力されています", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "U_Point　ポイント管理システム")
             Exit Sub
         End If
 
