@@ -42,6 +42,10 @@ Public Class KeyBoardTests
         Assert.Equal("あ", Keys(0).Text)
         Assert.Equal("あ", Keys(0).Tag)
         Assert.Equal(9, ModeKeys.Count)
+        Assert.Equal("り", Keys(21).Text)
+        Assert.Equal("", Keys(22).Text)
+        Click(Keys(21))
+        Assert.Equal({"WM_IME_CHAR り"}, Received)
     End Sub
 
     <Fact>
