@@ -9,6 +9,18 @@ Public Class KeyBoardTests
     Private Shared Function SetForegroundWindow(ByVal hWnd As IntPtr) As Integer
     End Function
 
+    <DllImport("user32.dll")>
+    Private Shared Function GetForegroundWindow() As IntPtr
+    End Function
+
+    <DllImport("user32.dll")>
+    Private Shared Function GetWindowThreadProcessId(ByVal hWnd As IntPtr, ByVal processId As IntPtr) As Integer
+    End Function
+
+    <DllImport("user32.dll")>
+    Private Shared Function AttachThreadInput(ByVal idAttach As Integer, ByVal idAttachTo As Integer, ByVal fAttach As Boolean) As Boolean
+    End Function
+
     Private ReadOnly log As String = Path.GetTempFileName()
     Private ReadOnly form As New U_KeyBoard.Form1
 
@@ -20,6 +32,9 @@ Public Class KeyBoardTests
     Public Sub Dispose() Implements IDisposable.Dispose
         ' The keyboard's timer is not the form's component: it would tick on after the form.
         TimerOf(form).Dispose()
+        ' Its attachment to the foreground thread outlives the form: undone, so each test's keys
+        ' attach for themselves.
+        AttachThreadInput(GetWindowThreadProcessId(form.Handle, IntPtr.Zero), GetWindowThreadProcessId(GetForegroundWindow(), IntPtr.Zero), False)
         form.Close()
         File.Delete(log)
     End Sub
@@ -83,7 +98,9 @@ Public Class KeyBoardTests
         Dim tables As Type = GetType(U_KeyBoard.Form1).Assembly.GetType("U_KeyBoard.MdlPub")
         Dim names As String() = {"KeyJPH", "KeyJPK", "KeyEnZenLow", "KeyEnZenLUp", "KeyJPKHan", "KeyEnLow", "KeyEnUp"}
         For mode As Integer = 0 To 6
+            Dim old As Control = Keys(0)
             Click(ModeKeys(mode))
+            Assert.True(old.IsDisposed)
             Dim table As Object() = CType(tables.GetField(names(mode)).GetValue(Nothing), Object())
             Assert.Equal(65, Keys.Count)
             For i As Integer = 0 To 64

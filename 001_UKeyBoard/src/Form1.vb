@@ -154,17 +154,19 @@ Public Class Form1
 
         Dim wid As Integer = 1
         Dim nowThread As Integer = GetWindowThreadProcessId(hWnd, wid)
+        ' The OS thread ID of this form's thread, which runs this handler
+        Dim myThread As Integer = GetWindowThreadProcessId(Me.Handle, 0)
         Dim r As Integer
         Dim rAttach As Integer
 
-        If nowThread = Threading.Thread.CurrentThread.ManagedThreadId Then
+        If nowThread = myThread Then
             ' GetFocus only sees the calling thread's input queue, so the foreground thread's
             ' input is attached just for this call and detached right after.
             r = GetFocus()
         Else
-            rAttach = AttachThreadInput(Threading.Thread.CurrentThread.ManagedThreadId, nowThread, True)
+            rAttach = AttachThreadInput(myThread, nowThread, True)
             r = GetFocus()
-            rAttach = AttachThreadInput(Threading.Thread.CurrentThread.ManagedThreadId, nowThread, False)
+            rAttach = AttachThreadInput(myThread, nowThread, False)
         End If
 
         Return r
@@ -259,7 +261,15 @@ Public Class Form1
         'キーボードボタンの作成
         Dim Btn(65) As Button
 
+        Dim OldBtn(TableLayoutPanel1.Controls.Count - 1) As Control
+        TableLayoutPanel1.Controls.CopyTo(OldBtn, 0)
         TableLayoutPanel1.Controls.Clear()
+
+        '前のボタンとそのフォントを破棄
+        For Each Old As Control In OldBtn
+            Old.Font.Dispose()
+            Old.Dispose()
+        Next
 
         ' StrKey must hold at least 65 entries (13 columns x 5 rows), or indexing throws. Entries
         ' are read late-bound through .Text and .ValKey.
@@ -318,8 +328,8 @@ Public Class Form1
 
     ''' <summary>
     ''' If this form becomes foreground, foreground is handed back to the last recorded window.
-    ''' Otherwise the new foreground window is recorded and this thread's input is attached to its
-    ''' thread.
+    ''' Otherwise the new foreground window is recorded and this thread's input is moved from the
+    ''' last recorded window's thread to its thread.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         'このフォームの衝突スレッドIDを取得する
@@ -340,6 +350,7 @@ Public Class Form1
             'アクティブになっているウィンドウが記録されているものと異なる場合
         ElseIf MyWinHandle <> OldWindowHandle Then
             '衝突先をアクティブになったウィンドウに切り替える
+            AttachThreadInput(intAppID, GetWindowThreadProcessId(OldWindowHandle, 0), False)
             intTargetID = GetWindowThreadProcessId(MyWinHandle, 0)
             AttachThreadInput(intAppID, intTargetID, True)
             '記録を更新する

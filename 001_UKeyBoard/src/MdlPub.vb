@@ -35,7 +35,7 @@ Module MdlPub
         New Key("ｖ", "ｖ"), New Key("ｗ", "ｗ"), New Key("ｘ", "ｘ"), New Key("ｙ", "ｙ"), New Key("ｚ", "ｚ"), New Key("，", "，"), New Key("．", "．"), New Key("[", SendKeys.wVk.VK_OEM_4), New Key("]", SendKeys.wVk.VK_OEM_6), New Key("", ""), New Key("空白", SendKeys.wVk.VK_SPACE), New Key("→", SendKeys.wVk.VK_RIGHT), New Key("確定", SendKeys.wVk.VK_RETURN)}
 
     ''' <summary>
-    ''' Both 36 and 47 send VK_SUBTRACT. The "," key at 57 has an empty string as its key, and "."
+    ''' Both 36 and 47 send VK_SUBTRACT. The "," key at 57 types "，" as KeyEnZenLow does, and "."
     ''' sends VK_DECIMAL instead of a full-width character.
     ''' </summary>
     Public KeyEnZenLUp() As Key = { _
@@ -43,16 +43,16 @@ Module MdlPub
         New Key("Del", SendKeys.wVk.VK_DELETE), New Key("BS ", SendKeys.wVk.VK_BACK), New Key("Ａ", "Ａ"), New Key("Ｂ", "Ｂ"), New Key("Ｃ", "Ｃ"), New Key("Ｄ", "Ｄ"), New Key("Ｅ", "Ｅ"), New Key("Ｆ", "Ｆ"), New Key("Ｇ", "Ｇ"), New Key("", ""), New Key("/", SendKeys.wVk.VK_OEM_2), New Key("", ""), New Key("", ""), New Key("↑", SendKeys.wVk.VK_UP), New Key("ESC", SendKeys.wVk.VK_ESCAPE), _
         New Key("Ｈ", "Ｈ"), New Key("Ｉ", "Ｉ"), New Key("Ｊ", "Ｊ"), New Key("Ｋ", "Ｋ"), New Key("Ｌ", "Ｌ"), New Key("Ｍ", "Ｍ"), New Key("Ｎ", "Ｎ"), New Key("\", SendKeys.wVk.VK_OEM_5), New Key("+", SendKeys.wVk.VK_ADD), New Key("*", SendKeys.wVk.VK_MULTIPLY), New Key("-", SendKeys.wVk.VK_SUBTRACT), New Key("↓", SendKeys.wVk.VK_DOWN), New Key("Home", SendKeys.wVk.VK_HOME), _
         New Key("Ｏ", "Ｏ"), New Key("Ｐ", "Ｐ"), New Key("Ｑ", "Ｑ"), New Key("Ｒ", "Ｒ"), New Key("Ｓ", "Ｓ"), New Key("Ｔ", "Ｔ"), New Key("Ｕ", "Ｕ"), New Key("", ""), New Key("-", SendKeys.wVk.VK_SUBTRACT), New Key("", ""), New Key("", ""), New Key("←", SendKeys.wVk.VK_LEFT), New Key("END", SendKeys.wVk.VK_END), _
-        New Key("Ｖ", "Ｖ"), New Key("Ｗ", "Ｗ"), New Key("Ｘ", "Ｘ"), New Key("Ｙ", "Ｙ"), New Key("Ｚ", "Ｚ"), New Key(",", ""), New Key(".", SendKeys.wVk.VK_DECIMAL), New Key("[", SendKeys.wVk.VK_OEM_4), New Key("]", SendKeys.wVk.VK_OEM_6), New Key("", ""), New Key("空白", SendKeys.wVk.VK_SPACE), New Key("→", SendKeys.wVk.VK_RIGHT), New Key("確定", SendKeys.wVk.VK_RETURN)}
+        New Key("Ｖ", "Ｖ"), New Key("Ｗ", "Ｗ"), New Key("Ｘ", "Ｘ"), New Key("Ｙ", "Ｙ"), New Key("Ｚ", "Ｚ"), New Key(",", "，"), New Key(".", SendKeys.wVk.VK_DECIMAL), New Key("[", SendKeys.wVk.VK_OEM_4), New Key("]", SendKeys.wVk.VK_OEM_6), New Key("", ""), New Key("空白", SendKeys.wVk.VK_SPACE), New Key("→", SendKeys.wVk.VK_RIGHT), New Key("確定", SendKeys.wVk.VK_RETURN)}
 
 
     ''' <summary>
-    ''' The quote key at 23 has an empty string as its key. The 。 at index 10 is the full-width
+    ''' The quote key at 23 types the quote as KeyJPH does. The 。 at index 10 is the full-width
     ''' form, the same one the other kana tables use.
     ''' </summary>
     Public KeyJPKHan() As Key = { _
         New Key("ｱ", "ｱ"), New Key("ｶ", "ｶ"), New Key("ｻ", "ｻ"), New Key("ﾀ", "ﾀ"), New Key("ﾅ", "ﾅ"), New Key("ﾊ", "ﾊ"), New Key("ﾏ", "ﾏ"), New Key("ﾔ", "ﾔ"), New Key("ﾗ", "ﾗ"), New Key("ﾜ", "ﾜ"), New Key("。", "。"), _
-        New Key("Del", SendKeys.wVk.VK_DELETE), New Key("BS ", SendKeys.wVk.VK_BACK), New Key("ｲ", "ｲ"), New Key("ｷ", "ｷ"), New Key("ｼ", "ｼ"), New Key("ﾁ", "ﾁ"), New Key("ﾆ", "ﾆ"), New Key("ﾋ", "ﾋ"), New Key("ﾐ", "ﾐ"), New Key("", ""), New Key("ﾘ", "ﾘ"), New Key("", ""), New Key("""", ""), New Key("↑", SendKeys.wVk.VK_UP), New Key("ESC", SendKeys.wVk.VK_ESCAPE), _
+        New Key("Del", SendKeys.wVk.VK_DELETE), New Key("BS ", SendKeys.wVk.VK_BACK), New Key("ｲ", "ｲ"), New Key("ｷ", "ｷ"), New Key("ｼ", "ｼ"), New Key("ﾁ", "ﾁ"), New Key("ﾆ", "ﾆ"), New Key("ﾋ", "ﾋ"), New Key("ﾐ", "ﾐ"), New Key("", ""), New Key("ﾘ", "ﾘ"), New Key("", ""), New Key("""", """"), New Key("↑", SendKeys.wVk.VK_UP), New Key("ESC", SendKeys.wVk.VK_ESCAPE), _
         New Key("ｳ", "ｳ"), New Key("ｸ", "ｸ"), New Key("ｽ", "ｽ"), New Key("ﾂ", "ﾂ"), New Key("ﾇ", "ﾇ"), New Key("ﾌ", "ﾌ"), New Key("ﾑ", "ﾑ"), New Key("ﾕ", "ﾕ"), New Key("ﾙ", "ﾙ"), New Key("ｦ", "ｦ"), New Key("－", SendKeys.wVk.VK_SUBTRACT), New Key("↓", SendKeys.wVk.VK_DOWN), New Key("Home", SendKeys.wVk.VK_HOME), _
         New Key("ｴ", "ｴ"), New Key("ｹ", "ｹ"), New Key("ｾ", "ｾ"), New Key("ﾃ", "ﾃ"), New Key("ﾈ", "ﾈ"), New Key("ﾍ", "ﾍ"), New Key("ﾒ", "ﾒ"), New Key("", ""), New Key("ﾚ", "ﾚ"), New Key("", ""), New Key("", ""), New Key("←", SendKeys.wVk.VK_LEFT), New Key("END", SendKeys.wVk.VK_END), _
         New Key("ｵ", "ｵ"), New Key("ｺ", "ｺ"), New Key("ｿ", "ｿ"), New Key("ﾄ", "ﾄ"), New Key("ﾉ", "ﾉ"), New Key("ﾎ", "ﾎ"), New Key("ﾓ", "ﾓ"), New Key("ﾖ", "ﾖ"), New Key("ﾛ", "ﾛ"), New Key("ﾝ", "ﾝ"), New Key("空白", SendKeys.wVk.VK_SPACE), New Key("→", SendKeys.wVk.VK_RIGHT), New Key("確定", SendKeys.wVk.VK_RETURN)}

@@ -1,7 +1,9 @@
 /*
  * Stand-in for Windows' window manager (user32.dll), built as libuser32.so for Mono.
- * It keeps one foreground window handle, standing for the other program's window, and
- * records what the focused window receives, one line per event, on standard output or
+ * It keeps one foreground window handle, standing for the other program's window, owned by
+ * the other program's thread; any other window is the calling thread's own. GetFocus gives
+ * the focused window only to a thread whose input is attached to that thread. It records
+ * what the focused window receives, one line per event, on standard output or
  * appended to the file named by the environment variable USER32_LOG.
  */
 #include <iconv.h>
@@ -9,6 +11,7 @@
 #include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
+#include <sys/syscall.h>
 #include <unistd.h>
 
 #define WM_IME_CHAR 0x286
@@ -28,7 +31,15 @@ typedef struct {
     KEYBDINPUT ki;
 } INPUT;
 
+#define OTHER_THREAD 0x7FFF0001
+
 static intptr_t foreground = 0x10010;
+static int attached = 0;   /* the thread whose input is attached to OTHER_THREAD */
+
+static int this_thread(void)
+{
+    return (int)syscall(SYS_gettid);
+}
 
 static void record(const char *format, ...)
 {
@@ -61,20 +72,28 @@ int SetForegroundWindow(intptr_t hwnd)
 
 intptr_t GetFocus(void)
 {
-    return foreground;
+    return attached == this_thread() ? foreground : 0;
 }
 
 int GetWindowThreadProcessId(intptr_t hwnd, int *process_id)
 {
-    (void)hwnd;
+    int other = hwnd == foreground;
     if (process_id)
         *process_id = (int)getpid();
-    return (int)getpid();
+    return other ? OTHER_THREAD : this_thread();
 }
 
+/* Fails, as on Windows, for a thread that is not one of this process's. */
 int AttachThreadInput(int attach, int attach_to, int do_attach)
 {
-    (void)attach; (void)attach_to; (void)do_attach;
+    char task[64];
+    snprintf(task, sizeof task, "/proc/self/task/%d", attach);
+    if (attach_to != OTHER_THREAD || access(task, F_OK) != 0)
+        return 0;
+    if (do_attach)
+        attached = attach;
+    else if (attached == attach)
+        attached = 0;
     return 1;
 }
 
@@ -92,8 +111,8 @@ int SendMessageA(int hwnd, unsigned int msg, int wparam, int lparam)
     char *in = sjis, *out = utf8;
     size_t in_left = 0, out_left = sizeof utf8 - 1;
     iconv_t cd;
-    (void)hwnd; (void)lparam;
-    if (msg != WM_IME_CHAR)
+    (void)lparam;
+    if (msg != WM_IME_CHAR || hwnd == 0)
         return 0;
     if (code > 0xFF)
         sjis[in_left++] = (char)(code >> 8);
