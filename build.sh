@@ -8,7 +8,7 @@ gcc -shared -fPIC -o out/libuser32.so stubs/user32/user32.c
 gcc -shared -fPIC -o out/libfelicalib.so stubs/felicalib/felicalib.c
 gcc -o out/osk.exe stubs/osk/osk.c
 dotnet build tests/Tests.vbproj -nologo -v q
-# Form2's postal lookup looks for data\USER.TXT: Windows finds Data there, Mono needs the link.
+# Form2's postal lookup looks for data\KEN_ALL.CSV: Windows finds Data there, Mono needs the link.
 ln -sfn Data out/data
 ln -sfn Data tests/bin/data
 [ "${1:-}" = test ] || exit 0

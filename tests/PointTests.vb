@@ -72,8 +72,8 @@ Public Class PointTests
         form.Lab_Dm2.Checked = True
     End Sub
 
-    Private Function Registered() As String
-        Return """0123456789ABCDEF"",""山田"",""太郎"",""やまだ"",""たろう"",""0312345678"",""100-0001"",""東京都千代田区"",""千代田"",""taro@example.jp"",""True"",""False"",""" & Format(Now, "yyyy/MM/dd") & """"
+    Private Function Registered(ByVal crateday As String) As String
+        Return """0123456789ABCDEF"",""山田"",""太郎"",""やまだ"",""たろう"",""0312345678"",""100-0001"",""東京都千代田区"",""千代田"",""taro@example.jp"",""True"",""False"",""" & crateday & """"
     End Function
 
     ''' <summary>
@@ -138,17 +138,19 @@ Public Class PointTests
         Dim form As U_Point.Form2 = ScanCard()
         Fill(form)
         Assert.Null(Press(form, "Button1"))
-        Assert.Equal({Header, Registered()}, Users)
+        Assert.Equal({Header, Registered(Format(Now, "yyyy/MM/dd"))}, Users)
         AssertHandedBack()
     End Sub
 
     <Fact>
     Public Sub RegisteredCardIsRewrittenAndOthersStay()
-        WriteUsers(Header, """0123456789ABCDEF"",""旧"",""名"",""きゅう"",""めい"","""","""","""","""","""",""False"",""False"",""2020/01/01""", Other)
+        ' Another customer's mail holds this card's ID: only the line with the ID itself changes.
+        Dim mailHoldsId As String = Other.Replace(""""",""False""", """0123456789ABCDEF@example.jp"",""False""")
+        WriteUsers(Header, """0123456789ABCDEF"",""旧"",""名"",""きゅう"",""めい"","""","""","""","""","""",""False"",""False"",""2019/05/05""", mailHoldsId)
         Dim form As U_Point.Form2 = ScanCard()
         Fill(form)
         Assert.Null(Press(form, "Button1"))
-        Assert.Equal({Header, Registered(), Other}, Users)
+        Assert.Equal({Header, Registered("2019/05/05"), mailHoldsId}, Users)
         AssertHandedBack()
     End Sub
 

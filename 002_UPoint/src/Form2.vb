@@ -70,7 +70,7 @@ Public Class Form2
         Form1.chk_Regist.Checked = False
 
         ' The slide-out runs before Close so the window handle is still valid.
-        AnimateWindow(Me.Handle, 200, AnimateWindowFlags.AW_HOR_NEGATIVE)
+        AnimateWindow(Me.Handle, 200, AnimateWindowFlags.AW_HIDE Or AnimateWindowFlags.AW_SLIDE Or AnimateWindowFlags.AW_HOR_NEGATIVE)
 
         Form1.Timer1.Start()
 
@@ -90,7 +90,7 @@ Public Class Form2
         End If
 
         ' 住所ﾌｧｲﾙの存在ﾁｪｯｸ
-        StrDirFile = AppPath & "\data\USER.TXT"
+        StrDirFile = AppPath & "\data\KEN_ALL.CSV"
         If System.IO.File.Exists(StrDirFile) = False Then
             StrMsg = ""
             StrMsg = StrMsg & "住所ﾃﾞｰﾀが削除されています。" & vbCrLf
@@ -98,6 +98,7 @@ Public Class Form2
             StrMsg = StrMsg & "郵便番号検索は使用できません" & vbCrLf
             StrMsg = StrMsg & vbCrLf
             MsgBox(StrMsg, MsgBoxStyle.Exclamation, "U_Point　ポイント管理システム")
+            Exit Sub
         End If
 
         ' レコードセット作成
@@ -119,6 +120,7 @@ Public Class Form2
         ' レコードが存在しない場合(郵便番号が存在しない場合)
         If rs.EOF Then
             ' An unknown postal code leaves the address boxes unchanged and shows no message.
+            rs.Close()
             Exit Sub
 
 
@@ -335,27 +337,27 @@ Err_Exit:
         End If
 
         'ダブルクオート
-        If InStr(Lab_IdName1.Text, """") <> 0 Or InStr(Lab_IdName1.Text, """") <> 0 Then
+        If InStr(Lab_IdName1.Text, """") <> 0 Or InStr(Lab_IdName1.Text, ChrW(&H201D)) <> 0 Then
             MsgBox("おなまえ１にクォーテーションが入力されています", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "U_Point　ポイント管理システム")
             Exit Sub
         End If
-        If InStr(Lab_IdName2.Text, """") <> 0 Or InStr(Lab_IdName2.Text, """") <> 0 Then
+        If InStr(Lab_IdName2.Text, """") <> 0 Or InStr(Lab_IdName2.Text, ChrW(&H201D)) <> 0 Then
             MsgBox("おなまえ２にクォーテーションが入力されています", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "U_Point　ポイント管理システム")
             Exit Sub
         End If
-        If InStr(Lab_Namekana1.Text, """") <> 0 Or InStr(Lab_Namekana1.Text, """") <> 0 Then
+        If InStr(Lab_Namekana1.Text, """") <> 0 Or InStr(Lab_Namekana1.Text, ChrW(&H201D)) <> 0 Then
             MsgBox("ふりかな１にクォーテーションが入力されています", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "U_Point　ポイント管理システム")
             Exit Sub
         End If
-        If InStr(Lab_Namekana2.Text, """") <> 0 Or InStr(Lab_Namekana2.Text, """") <> 0 Then
+        If InStr(Lab_Namekana2.Text, """") <> 0 Or InStr(Lab_Namekana2.Text, ChrW(&H201D)) <> 0 Then
             MsgBox("ふりかな２にクォーテーションが入力されています", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "U_Point　ポイント管理システム")
             Exit Sub
         End If
-        If InStr(Lab_Ad1.Text, """") <> 0 Or InStr(Lab_Ad1.Text, """") <> 0 Then
+        If InStr(Lab_Ad1.Text, """") <> 0 Or InStr(Lab_Ad1.Text, ChrW(&H201D)) <> 0 Then
             MsgBox("住所１にクォーテーションが入力されています", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "U_Point　ポイント管理システム")
             Exit Sub
         End If
-        If InStr(Lab_Ad2.Text, """") <> 0 Or InStr(Lab_Ad2.Text, """") <> 0 Then
+        If InStr(Lab_Ad2.Text, """") <> 0 Or InStr(Lab_Ad2.Text, ChrW(&H201D)) <> 0 Then
             MsgBox("住所２がにクォーテーションが入力されています", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "U_Point　ポイント管理システム")
             Exit Sub
         End If
@@ -452,11 +454,11 @@ Err_Exit:
             ' ReadLine returns Nothing at end of file, which ends the loop; an empty file leaves
             ' the buffer empty.
             Do Until strData Is Nothing
-                If strData Like "*" & Lab_IdNo2.Text & "*" Then
-                    ' The matched line is rebuilt from the form with every field wrapped in double
-                    ' quotes, in the same column order as the SELECT above, and the last field set
-                    ' to today's date in yyyy/MM/dd form.
-                    strData = """" & Lab_IdNo2.Text & """,""" & Lab_IdName1.Text & """,""" & Lab_IdName2.Text & """,""" & Lab_Namekana1.Text & """,""" & Lab_Namekana2.Text & """,""" & Lab_Tel2.Text & """,""" & Lab_Post2.Text & """,""" & Lab_Ad1.Text & """,""" & Lab_Ad2.Text & """,""" & Lab_Mail2.Text & """,""" & Lab_Dm2.Checked & """,""" & Lab_Mailmag2.Checked & """,""" & Format(Now, "yyyy/MM/dd") & """"
+                If Replace(Split(strData, ",")(0), """", "") = Lab_IdNo2.Text Then
+                    ' The line whose first field, the id, is this card's is rebuilt from the form
+                    ' with every field wrapped in double quotes, in the same column order as the
+                    ' SELECT above, and the last field, the registration date, kept as it was.
+                    strData = """" & Lab_IdNo2.Text & """,""" & Lab_IdName1.Text & """,""" & Lab_IdName2.Text & """,""" & Lab_Namekana1.Text & """,""" & Lab_Namekana2.Text & """,""" & Lab_Tel2.Text & """,""" & Lab_Post2.Text & """,""" & Lab_Ad1.Text & """,""" & Lab_Ad2.Text & """,""" & Lab_Mail2.Text & """,""" & Lab_Dm2.Checked & """,""" & Lab_Mailmag2.Checked & """," & Mid(strData, InStrRev(strData, ",") + 1)
                     ' Every line, changed or not, goes into the buffer with a newline, because the
                     ' file is rewritten in full rather than patched.
                     txtLine.AppendText(strData & System.Environment.NewLine)

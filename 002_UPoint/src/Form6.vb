@@ -8,7 +8,7 @@ Public Class Form6
         For Each p In Process.GetProcessesByName("osk")
             p.CloseMainWindow()
         Next
-        AnimateWindow(Me.Handle, 200, AnimateWindowFlags.AW_HOR_NEGATIVE)
+        AnimateWindow(Me.Handle, 200, AnimateWindowFlags.AW_HIDE Or AnimateWindowFlags.AW_SLIDE Or AnimateWindowFlags.AW_HOR_NEGATIVE)
 
         Me.Close()
 

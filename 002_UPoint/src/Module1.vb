@@ -156,6 +156,7 @@ Module Module1
 
         ChkFlg = True
 ERR_RTN:
+        U_KEYCHECK = ChkFlg
         Exit Function
 ERR_SUB:
         GoTo ERR_RTN
