@@ -96,7 +96,7 @@ Public Class KeyBoardTests
     <Fact>
     Public Sub ModeKeysRebuildKeysFromTheirTables()
         Dim tables As Type = GetType(U_KeyBoard.Form1).Assembly.GetType("U_KeyBoard.MdlPub")
-        Dim names As String() = {"KeyJPH", "KeyJPK", "KeyEnZenLow", "KeyEnZenLUp", "KeyJPKHan", "KeyEnLow", "KeyEnUp"}
+        Dim names As String() = {"KeyJPH", "KeyJPK", "KeyEnZenLow", "KeyEnZenUp", "KeyJPKHan", "KeyEnLow", "KeyEnUp"}
         For mode As Integer = 0 To 6
             Dim old As Control = Keys(0)
             Click(ModeKeys(mode))

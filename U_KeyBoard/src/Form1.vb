@@ -157,16 +157,15 @@ Public Class Form1
         ' The OS thread ID of this form's thread, which runs this handler
         Dim myThread As Integer = GetWindowThreadProcessId(Me.Handle, 0)
         Dim r As Integer
-        Dim rAttach As Integer
 
         If nowThread = myThread Then
             ' GetFocus only sees the calling thread's input queue, so the foreground thread's
             ' input is attached just for this call and detached right after.
             r = GetFocus()
         Else
-            rAttach = AttachThreadInput(myThread, nowThread, True)
+            AttachThreadInput(myThread, nowThread, True)
             r = GetFocus()
-            rAttach = AttachThreadInput(myThread, nowThread, False)
+            AttachThreadInput(myThread, nowThread, False)
         End If
 
         Return r
@@ -192,16 +191,16 @@ Public Class Form1
                 End If
 
                 '押されたフォームを保持
-                Dim FocusHand As IntPtr = GetFocusWindow()
+                Dim FocusHand As Integer = GetFocusWindow()
 
                 '改行を制御文字に置き換え
                 Dim strtmp As String = Replace(CStr(btn.Tag), vbCrLf, Chr(1))
                 '一文字づつ処理
                 Dim Str As String = Replace(Mid(strtmp, 1, 1), Chr(1), vbCrLf)
                 'wParamの値
-                Dim wArg As Long = Asc(Str)
+                Dim wArg As Integer = Asc(Str)
                 '選択されているフォームにメッセージを送信
-                SendMessage(CType(FocusHand, Integer), WM_IME_CHAR, CType(wArg, Integer), 0)
+                SendMessage(FocusHand, WM_IME_CHAR, wArg, 0)
         End Select
     End Sub
 
@@ -232,7 +231,7 @@ Public Class Form1
                             Exit Sub
                         End If
                     Case "4"
-                        If Btn_Set(KeyEnZenLUp) = False Then
+                        If Btn_Set(KeyEnZenUp) = False Then
                             Exit Sub
                         End If
                     Case "5"
@@ -339,22 +338,22 @@ Public Class Form1
         Static intAppID As Integer = GetWindowThreadProcessId(Me.Handle, 0)
         Dim intTargetID As Integer
 
-        Dim MyWinHandle As IntPtr = GetForegroundWindow
+        Dim ActiveWinHandle As IntPtr = GetForegroundWindow
 
         'アクティブになっているウィンドウが自己で、かつ以前アクティブであったウィンドウが
         'ゼロ（非アクティブ）では無いとき
-        If MyWinHandle = Me.Handle AndAlso OldWindowHandle <> IntPtr.Zero Then
+        If ActiveWinHandle = Me.Handle AndAlso OldWindowHandle <> IntPtr.Zero Then
             'アクティブウィンドウを復元する
             SetForegroundWindow(OldWindowHandle)
 
             'アクティブになっているウィンドウが記録されているものと異なる場合
-        ElseIf MyWinHandle <> OldWindowHandle Then
+        ElseIf ActiveWinHandle <> OldWindowHandle Then
             '衝突先をアクティブになったウィンドウに切り替える
             AttachThreadInput(intAppID, GetWindowThreadProcessId(OldWindowHandle, 0), False)
-            intTargetID = GetWindowThreadProcessId(MyWinHandle, 0)
+            intTargetID = GetWindowThreadProcessId(ActiveWinHandle, 0)
             AttachThreadInput(intAppID, intTargetID, True)
             '記録を更新する
-            OldWindowHandle = MyWinHandle
+            OldWindowHandle = ActiveWinHandle
         Else
             '特に何もしない！
         End If

@@ -38,7 +38,7 @@ Module MdlPub
     ''' Both 36 and 47 send VK_SUBTRACT. The "," key at 57 types "，" as KeyEnZenLow does, and "."
     ''' sends VK_DECIMAL instead of a full-width character.
     ''' </summary>
-    Public KeyEnZenLUp() As Key = { _
+    Public KeyEnZenUp() As Key = { _
         New Key("０", "０"), New Key("１", "１"), New Key("２", "２"), New Key("３", "３"), New Key("４", "４"), New Key("５", "５"), New Key("６", "６"), New Key("７", "７"), New Key("８", "８"), New Key("９", "９"), New Key("＠", "＠"), _
         New Key("Del", SendKeys.wVk.VK_DELETE), New Key("BS ", SendKeys.wVk.VK_BACK), New Key("Ａ", "Ａ"), New Key("Ｂ", "Ｂ"), New Key("Ｃ", "Ｃ"), New Key("Ｄ", "Ｄ"), New Key("Ｅ", "Ｅ"), New Key("Ｆ", "Ｆ"), New Key("Ｇ", "Ｇ"), New Key("", ""), New Key("/", SendKeys.wVk.VK_OEM_2), New Key("", ""), New Key("", ""), New Key("↑", SendKeys.wVk.VK_UP), New Key("ESC", SendKeys.wVk.VK_ESCAPE), _
         New Key("Ｈ", "Ｈ"), New Key("Ｉ", "Ｉ"), New Key("Ｊ", "Ｊ"), New Key("Ｋ", "Ｋ"), New Key("Ｌ", "Ｌ"), New Key("Ｍ", "Ｍ"), New Key("Ｎ", "Ｎ"), New Key("\", SendKeys.wVk.VK_OEM_5), New Key("+", SendKeys.wVk.VK_ADD), New Key("*", SendKeys.wVk.VK_MULTIPLY), New Key("-", SendKeys.wVk.VK_SUBTRACT), New Key("↓", SendKeys.wVk.VK_DOWN), New Key("Home", SendKeys.wVk.VK_HOME), _
