@@ -61,7 +61,7 @@ Public Class Form2
             Exit Sub
         End Try
         ' Applies the font only when a family was loaded; otherwise the designer fonts remain.
-        Call GetAllControls(Me)
+        Call SetAllControlsFont(Me)
     End Sub
 
     Public Sub Btn_close_Click(sender As System.Object, e As System.EventArgs) Handles Btn_close.Click
@@ -149,7 +149,7 @@ Err_Exit:
         Exit Sub
     End Sub
 
-    Private Sub TextBox1_MouseClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles Lab_IdName1.MouseClick
+    Private Sub Lab_IdName1_MouseClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles Lab_IdName1.MouseClick
         Call U_KEYCHECK()
 
     End Sub
@@ -442,9 +442,8 @@ Err_Exit:
             ' 読み込み
 
             Dim strData As String = ""
-            ' Code page 932 is Shift_JIS; the file is read in that encoding line by line.
-            sr = New StreamReader(AppPath & "\Data\USER.TXT", _
-                          System.Text.Encoding.GetEncoding(932))
+            ' enc is code page 932, Shift_JIS; the file is read in that encoding line by line.
+            sr = New StreamReader(AppPath & "\Data\USER.TXT", enc)
             ' txtLine is a hidden buffer for the rebuilt file; it is cleared first so text from an
             ' earlier save is not written back.
             txtLine.Text = ""
@@ -476,7 +475,7 @@ Err_Exit:
             Dim hWrite As System.IO.StreamWriter
             ' False means overwrite, so the whole file is replaced by the buffer; the same code
             ' page 932 is used as for reading so Japanese text keeps its bytes.
-            hWrite = New System.IO.StreamWriter(AppPath & "\Data\USER.TXT", False, System.Text.Encoding.GetEncoding(932))
+            hWrite = New System.IO.StreamWriter(AppPath & "\Data\USER.TXT", False, enc)
             hWrite.Write(txtLine.Text)
             hWrite.Close()
 

@@ -23,10 +23,10 @@ Public Class Form6
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim pp As Process
-        Dim kaigai As Boolean = False
+        Dim AdminChk As Boolean = False
 
         If TextBox1.Text = "kanrig" Then
-            kaigai = True
+            AdminChk = True
         End If
 
         For Each pp In Process.GetProcessesByName("osk")
@@ -35,7 +35,7 @@ Public Class Form6
 
         ' End stops the whole application at once, skipping the Closing events of other open
         ' forms.
-        If kaigai = True Then
+        If AdminChk = True Then
             End
         End If
 

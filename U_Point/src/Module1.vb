@@ -168,7 +168,7 @@ ERR_SUB:
     ''' Walks children depth first; set addedFont before calling. Size and unit are kept but the
     ''' style becomes Regular.
     ''' </summary>
-    Public Sub GetAllControls(ByVal control As Control)
+    Public Sub SetAllControlsFont(ByVal control As Control)
 
         If control.HasChildren = True Then
 
@@ -176,7 +176,7 @@ ERR_SUB:
 
             For Each ctl In control.Controls
 
-                GetAllControls(ctl)
+                SetAllControlsFont(ctl)
 
                 If TypeOf ctl Is TextBox Or TypeOf ctl Is Label Or TypeOf ctl Is CheckBox Then
                     displayFont = New Font(addedFont, ctl.Font.Size, FontStyle.Regular, ctl.Font.Unit)
